@@ -187,9 +187,9 @@ Public Class Form1
                         Case T_COLUMN.T_ICON
                             TiseiIcon.SetValue(s, TiseiIcon.Length - 1)
                         Case T_COLUMN.T_KAKUSEI
-                            TiseiKakusei.SetValue(IIf(s.Length = 0, 0, CInt(s)), TiseiKakusei.Length - 1)
+                            TiseiKakusei.SetValue(If(s.Length = 0, 0, CInt(s)), TiseiKakusei.Length - 1)
                         Case T_COLUMN.T_JISSOU1
-                            Jissou1.SetValue(IIf(s.Length = 0, 0, CInt(s)), Jissou1.Length - 1)
+                            Jissou1.SetValue(If(s.Length = 0, 0, CInt(s)), Jissou1.Length - 1)
                         Case Else
                     End Select
                     row = row + 1
