@@ -66,6 +66,10 @@ Public Class Form1
         Me.Width = 379
 
         Read_CSV()
+        ' 地勢ファイルが読めなかったときは起動を中止したままにする
+        If TiseiName(0) Is Nothing Then
+            Exit Sub
+        End If
         InitTimer()
         Cbo_Setting()
         JissouSetting()
@@ -80,7 +84,10 @@ Public Class Form1
 
     Private Sub Form_Close() Handles MyBase.FormClosed
 
-        Write_CSV()
+        ' 起動を中止したときは、保存済みの地勢ファイルを空の行で上書きしない
+        If Not TiseiName(0) Is Nothing Then
+            Write_CSV()
+        End If
 
     End Sub
 
@@ -273,6 +280,9 @@ Public Class Form1
         If chk_tyoumei.Checked = True Then
             SetSec = tyoumei
         End If
+        If Timers Is Nothing Then
+            Exit Sub
+        End If
         For i As Integer = 0 To CInt(NumericUpDown1.Value - 1)
             Timers(i).Jissou = SelectJissou
         Next
@@ -303,18 +313,19 @@ Public Class Form1
             SetSec = tyoumei
         End If
 
-        If TiseiName Is Nothing Then
+        If TiseiName Is Nothing OrElse TiseiName(0) Is Nothing Then
             Exit Sub
         End If
         ' Each row is 61 pixels tall, plus header and footer space. For example, 2 timers give 35
         ' + 122 + 45 = 202.
         Me.Height = 35 + NumericUpDown1.Value * 61 + 45
 
-        ' When shrinking, the surplus controls are taken off the form before ReDim Preserve drops
-        ' them from the array. Otherwise they would stay visible.
+        ' When shrinking, the surplus controls are taken off the form and disposed before ReDim
+        ' Preserve drops them from the array. Otherwise they would stay visible and keep counting.
         If Not Timers Is Nothing AndAlso NumericUpDown1.Value < Timers.Length Then
             For i As Integer = CInt(NumericUpDown1.Value) To Timers.Length - 1
                 Me.Controls.Remove(Timers(i))
+                Timers(i).Dispose()
             Next
 
             ReDim Preserve Timers(CInt(NumericUpDown1.Value - 1))
@@ -369,6 +380,9 @@ Public Class Form1
                 Jissou1(i) = 0
             End If
         Next
+        If Timers Is Nothing Then
+            Exit Sub
+        End If
         For i As Integer = 0 To CInt(NumericUpDown1.Value - 1)
             Timers(i).Jissou = Jissou1
         Next

@@ -16,10 +16,10 @@ Public Class Form1Tests
         Return IO.File.ReadAllLines(IO.Path.Combine(Folder, name), Text.Encoding.GetEncoding("Shift_JIS"))
     End Function
 
-    Private Sub Start(ByVal csv As String, Optional ByVal tyoumeiSet As Integer = 0)
+    Private Sub Start(ByVal csv As String, Optional ByVal tyoumeiSet As Integer = 0, Optional ByVal ini As Boolean = True)
         IO.Directory.CreateDirectory(Folder)
         IO.Directory.SetCurrentDirectory(Folder)
-        Write("tisei.ini", "[AutoSkill]" & vbCrLf & "Tyoumei=30" & vbCrLf & "Tyoumei_set=" & tyoumeiSet & vbCrLf &
+        If ini Then Write("tisei.ini", "[AutoSkill]" & vbCrLf & "Tyoumei=30" & vbCrLf & "Tyoumei_set=" & tyoumeiSet & vbCrLf &
               "[System]" & vbCrLf & "WarningSec=2" & vbCrLf & "IconColor_Fist=Red" & vbCrLf & "IconColor_Card=#0000FF" & vbCrLf)
         Write("tisei_default.csv", csv)
         Form = New Form1()
@@ -38,6 +38,15 @@ Public Class Form1Tests
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
+    End Sub
+
+    ' Closes each message box that the form shows, as a user pressing OK would.
+    Private WithEvents MessageCloser As New Timer With {.Interval = 200}
+
+    Private Sub MessageCloser_Tick() Handles MessageCloser.Tick
+        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) TypeOf f IsNot Form1).ToList()
+            box.Close()
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -62,6 +71,16 @@ Public Class Form1Tests
         Assert.Equal("砂漠", Items(0))
         Assert.False(Form.chk_tyoumei.Checked)
         Assert.Equal("7", Form.Timers(0).lbl_Sec.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithoutIni_Aborts_AndKeepsTheSavedTerrains()
+        MessageCloser.Start()
+        Start(Csv, ini:=False)
+        Assert.False(Form.chk_tyoumei.Enabled)
+        Write("tisei.csv", Csv)
+        Form.Close()
+        Assert.Equal({"平原,3,拳,0,1", "山岳,50,符,1,0", "森林,4,拳,2,1"}, Read("tisei.csv"))
     End Sub
 
     <Fact>
