@@ -185,7 +185,7 @@ Public Class Form1
                 ' The field position selects the array through T_COLUMN, so the CSV column order
                 ' must match the enum. Fields past T_JISSOU1 are read but not stored.
                 For Each s In ss
-                    s = s.Replace(Chr(13) & Chr(10), "")
+                    s = s.Replace(vbCrLf, "")
                     Select Case row
                         Case T_COLUMN.T_NAME
                             TiseiName.SetValue(s, TiseiName.Length - 1)
