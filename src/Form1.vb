@@ -155,8 +155,7 @@ Public Class Form1
             targetPath = csvPath
         End If
 
-        Dim row As Integer
-        Dim rowvalue As String
+        Dim column As Integer
         ' Reading and writing both use Shift_JIS. Changing one without the other would garble the
         ' terrain names.
         Using sr As New Microsoft.VisualBasic.FileIO.TextFieldParser(targetPath, System.Text.Encoding.GetEncoding("Shift_JIS"))
@@ -164,11 +163,10 @@ Public Class Form1
             sr.SetDelimiters(",")
 
             Dim s As String
-            Dim ss() As String
+            Dim fields() As String
             While sr.EndOfData = False
-                ss = sr.ReadFields()
-                rowvalue = ""
-                row = 0
+                fields = sr.ReadFields()
+                column = 0
                 If Not TiseiName Is Nothing AndAlso Not TiseiName(0) Is Nothing Then
 
                     ' Arrays start at length 1 with an empty slot 0, so the first row fills slot 0
@@ -184,9 +182,9 @@ Public Class Form1
 
                 ' The field position selects the array through T_COLUMN, so the CSV column order
                 ' must match the enum. Fields past T_JISSOU1 are read but not stored.
-                For Each s In ss
+                For Each s In fields
                     s = s.Replace(vbCrLf, "")
-                    Select Case row
+                    Select Case column
                         Case T_COLUMN.T_NAME
                             TiseiName.SetValue(s, TiseiName.Length - 1)
                         Case T_COLUMN.T_SEC
@@ -199,7 +197,7 @@ Public Class Form1
                             Jissou1.SetValue(If(s.Length = 0, 0, CInt(s)), Jissou1.Length - 1)
                         Case Else
                     End Select
-                    row = row + 1
+                    column = column + 1
                 Next
                 Console.WriteLine()
 
