@@ -258,7 +258,6 @@ Public Class Form1
     Private Sub rbt_Jissou_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbt_Jissou0.CheckedChanged, rbt_Jissou1.CheckedChanged
 
         Dim SelectJissou As Integer
-        Dim SetSec As Integer = 0
         Dim rb As RadioButton = DirectCast(sender, RadioButton)
 
         '実装除外選択
@@ -275,9 +274,6 @@ Public Class Form1
                 Exit Sub
         End Select
 
-        If chk_tyoumei.Checked = True Then
-            SetSec = tyoumei
-        End If
         If Timers Is Nothing Then
             Exit Sub
         End If
