@@ -47,7 +47,7 @@ Public Class Form1
 
         '設定ファイル
         Dim FileInfo1 As IO.FileInfo = New IO.FileInfo("tisei.ini")
-        Dim c As Integer = 0
+        Dim tyoumeiSet As Integer = 0
         If Not FileInfo1.Exists Then
             MsgBox("tisei.iniがありません")
             FormSet(False)
@@ -56,7 +56,7 @@ Public Class Form1
             Dim Ini As New IniFile("tisei.ini")
 
             tyoumei = Ini.ReadInteger("AutoSkill", "Tyoumei")
-            c = Ini.ReadInteger("AutoSkill", "Tyoumei_set")
+            tyoumeiSet = Ini.ReadInteger("AutoSkill", "Tyoumei_set")
             WarningSec = Ini.ReadInteger("System", "WarningSec")
 
             For i As Integer = 0 To Icon_color_name.Length - 1
@@ -76,7 +76,7 @@ Public Class Form1
 
         ' This runs after InitTimer because the CheckedChanged handler indexes Timers without a
         ' Nothing check.
-        If c = 1 Then
+        If tyoumeiSet = 1 Then
             chk_tyoumei.Checked = True
         End If
 
